@@ -708,36 +708,36 @@ Public Class Form1
         ' Unicode encoding with automatic embedding lets Polish letters such as the Ó in
         ' "ZAMÓWIENIE" render in the PDF.
         Dim options As PdfSharp.Drawing.XPdfFontOptions = New PdfSharp.Drawing.XPdfFontOptions(PdfSharp.Pdf.PdfFontEncoding.Unicode, PdfSharp.Pdf.PdfFontEmbedding.Automatic)
-        Dim timesFont5 As PdfSharp.Drawing.XFont = New PdfSharp.Drawing.XFont("Arial", 5, PdfSharp.Drawing.XFontStyle.Regular, options)
-        Dim timesFont6 As PdfSharp.Drawing.XFont = New PdfSharp.Drawing.XFont("Arial", 6, PdfSharp.Drawing.XFontStyle.Regular, options)
-        Dim timesFont7 As PdfSharp.Drawing.XFont = New PdfSharp.Drawing.XFont("Arial", 7, PdfSharp.Drawing.XFontStyle.Regular, options)
-        Dim timesFont8 As PdfSharp.Drawing.XFont = New PdfSharp.Drawing.XFont("Arial", 8, PdfSharp.Drawing.XFontStyle.Regular, options)
-        Dim timesFont9 As PdfSharp.Drawing.XFont = New PdfSharp.Drawing.XFont("Arial", 9, PdfSharp.Drawing.XFontStyle.Regular, options)
-        Dim timesFont10 As PdfSharp.Drawing.XFont = New PdfSharp.Drawing.XFont("Arial", 10, PdfSharp.Drawing.XFontStyle.Regular, options)
-        Dim timesFont11 As PdfSharp.Drawing.XFont = New PdfSharp.Drawing.XFont("Arial", 11, PdfSharp.Drawing.XFontStyle.Regular, options)
-        Dim timesFont12 As PdfSharp.Drawing.XFont = New PdfSharp.Drawing.XFont("Arial", 12, PdfSharp.Drawing.XFontStyle.Regular, options)
-        Dim timesFont13 As PdfSharp.Drawing.XFont = New PdfSharp.Drawing.XFont("Arial", 13, PdfSharp.Drawing.XFontStyle.Regular, options)
-        Dim timesFont14 As PdfSharp.Drawing.XFont = New PdfSharp.Drawing.XFont("Arial", 14, PdfSharp.Drawing.XFontStyle.Regular, options)
-        Dim timesFont15 As PdfSharp.Drawing.XFont = New PdfSharp.Drawing.XFont("Arial", 15, PdfSharp.Drawing.XFontStyle.Regular, options)
-        Dim timesFont16 As PdfSharp.Drawing.XFont = New PdfSharp.Drawing.XFont("Arial", 16, PdfSharp.Drawing.XFontStyle.Regular, options)
-        Dim timesFont26 As PdfSharp.Drawing.XFont = New PdfSharp.Drawing.XFont("Arial", 26, PdfSharp.Drawing.XFontStyle.Regular, options)
+        Dim timesFont5 As PdfSharp.Drawing.XFont = New PdfSharp.Drawing.XFont("Arial", 5, PdfSharp.Drawing.XFontStyleEx.Regular, options)
+        Dim timesFont6 As PdfSharp.Drawing.XFont = New PdfSharp.Drawing.XFont("Arial", 6, PdfSharp.Drawing.XFontStyleEx.Regular, options)
+        Dim timesFont7 As PdfSharp.Drawing.XFont = New PdfSharp.Drawing.XFont("Arial", 7, PdfSharp.Drawing.XFontStyleEx.Regular, options)
+        Dim timesFont8 As PdfSharp.Drawing.XFont = New PdfSharp.Drawing.XFont("Arial", 8, PdfSharp.Drawing.XFontStyleEx.Regular, options)
+        Dim timesFont9 As PdfSharp.Drawing.XFont = New PdfSharp.Drawing.XFont("Arial", 9, PdfSharp.Drawing.XFontStyleEx.Regular, options)
+        Dim timesFont10 As PdfSharp.Drawing.XFont = New PdfSharp.Drawing.XFont("Arial", 10, PdfSharp.Drawing.XFontStyleEx.Regular, options)
+        Dim timesFont11 As PdfSharp.Drawing.XFont = New PdfSharp.Drawing.XFont("Arial", 11, PdfSharp.Drawing.XFontStyleEx.Regular, options)
+        Dim timesFont12 As PdfSharp.Drawing.XFont = New PdfSharp.Drawing.XFont("Arial", 12, PdfSharp.Drawing.XFontStyleEx.Regular, options)
+        Dim timesFont13 As PdfSharp.Drawing.XFont = New PdfSharp.Drawing.XFont("Arial", 13, PdfSharp.Drawing.XFontStyleEx.Regular, options)
+        Dim timesFont14 As PdfSharp.Drawing.XFont = New PdfSharp.Drawing.XFont("Arial", 14, PdfSharp.Drawing.XFontStyleEx.Regular, options)
+        Dim timesFont15 As PdfSharp.Drawing.XFont = New PdfSharp.Drawing.XFont("Arial", 15, PdfSharp.Drawing.XFontStyleEx.Regular, options)
+        Dim timesFont16 As PdfSharp.Drawing.XFont = New PdfSharp.Drawing.XFont("Arial", 16, PdfSharp.Drawing.XFontStyleEx.Regular, options)
+        Dim timesFont26 As PdfSharp.Drawing.XFont = New PdfSharp.Drawing.XFont("Arial", 26, PdfSharp.Drawing.XFontStyleEx.Regular, options)
 
-        Dim timesFontv5 As PdfSharp.Drawing.XFont = New PdfSharp.Drawing.XFont("Verdana", 5, PdfSharp.Drawing.XFontStyle.Regular, options)
-        Dim timesFontv6 As PdfSharp.Drawing.XFont = New PdfSharp.Drawing.XFont("Verdana", 6, PdfSharp.Drawing.XFontStyle.Regular, options)
-        Dim timesFontv7 As PdfSharp.Drawing.XFont = New PdfSharp.Drawing.XFont("Verdana", 7, PdfSharp.Drawing.XFontStyle.Regular, options)
-        Dim timesFontv8 As PdfSharp.Drawing.XFont = New PdfSharp.Drawing.XFont("Verdana", 8, PdfSharp.Drawing.XFontStyle.Regular, options)
-        Dim timesFontv9 As PdfSharp.Drawing.XFont = New PdfSharp.Drawing.XFont("Verdana", 9, PdfSharp.Drawing.XFontStyle.Regular, options)
-        Dim timesFontv10 As PdfSharp.Drawing.XFont = New PdfSharp.Drawing.XFont("Verdana", 10, PdfSharp.Drawing.XFontStyle.Regular, options)
-        Dim timesFontv11 As PdfSharp.Drawing.XFont = New PdfSharp.Drawing.XFont("Verdana", 11, PdfSharp.Drawing.XFontStyle.Regular, options)
-        Dim timesFontv12 As PdfSharp.Drawing.XFont = New PdfSharp.Drawing.XFont("Verdana", 12, PdfSharp.Drawing.XFontStyle.Regular, options)
-        Dim timesFontv13 As PdfSharp.Drawing.XFont = New PdfSharp.Drawing.XFont("Verdana", 13, PdfSharp.Drawing.XFontStyle.Regular, options)
-        Dim timesFontv14 As PdfSharp.Drawing.XFont = New PdfSharp.Drawing.XFont("Verdana", 14, PdfSharp.Drawing.XFontStyle.Regular, options)
-        Dim timesFontv15 As PdfSharp.Drawing.XFont = New PdfSharp.Drawing.XFont("Verdana", 15, PdfSharp.Drawing.XFontStyle.Regular, options)
-        Dim timesFontv16 As PdfSharp.Drawing.XFont = New PdfSharp.Drawing.XFont("Verdana", 16, PdfSharp.Drawing.XFontStyle.Regular, options)
-        Dim timesFontv26 As PdfSharp.Drawing.XFont = New PdfSharp.Drawing.XFont("Verdana", 26, PdfSharp.Drawing.XFontStyle.Regular, options)
+        Dim timesFontv5 As PdfSharp.Drawing.XFont = New PdfSharp.Drawing.XFont("Verdana", 5, PdfSharp.Drawing.XFontStyleEx.Regular, options)
+        Dim timesFontv6 As PdfSharp.Drawing.XFont = New PdfSharp.Drawing.XFont("Verdana", 6, PdfSharp.Drawing.XFontStyleEx.Regular, options)
+        Dim timesFontv7 As PdfSharp.Drawing.XFont = New PdfSharp.Drawing.XFont("Verdana", 7, PdfSharp.Drawing.XFontStyleEx.Regular, options)
+        Dim timesFontv8 As PdfSharp.Drawing.XFont = New PdfSharp.Drawing.XFont("Verdana", 8, PdfSharp.Drawing.XFontStyleEx.Regular, options)
+        Dim timesFontv9 As PdfSharp.Drawing.XFont = New PdfSharp.Drawing.XFont("Verdana", 9, PdfSharp.Drawing.XFontStyleEx.Regular, options)
+        Dim timesFontv10 As PdfSharp.Drawing.XFont = New PdfSharp.Drawing.XFont("Verdana", 10, PdfSharp.Drawing.XFontStyleEx.Regular, options)
+        Dim timesFontv11 As PdfSharp.Drawing.XFont = New PdfSharp.Drawing.XFont("Verdana", 11, PdfSharp.Drawing.XFontStyleEx.Regular, options)
+        Dim timesFontv12 As PdfSharp.Drawing.XFont = New PdfSharp.Drawing.XFont("Verdana", 12, PdfSharp.Drawing.XFontStyleEx.Regular, options)
+        Dim timesFontv13 As PdfSharp.Drawing.XFont = New PdfSharp.Drawing.XFont("Verdana", 13, PdfSharp.Drawing.XFontStyleEx.Regular, options)
+        Dim timesFontv14 As PdfSharp.Drawing.XFont = New PdfSharp.Drawing.XFont("Verdana", 14, PdfSharp.Drawing.XFontStyleEx.Regular, options)
+        Dim timesFontv15 As PdfSharp.Drawing.XFont = New PdfSharp.Drawing.XFont("Verdana", 15, PdfSharp.Drawing.XFontStyleEx.Regular, options)
+        Dim timesFontv16 As PdfSharp.Drawing.XFont = New PdfSharp.Drawing.XFont("Verdana", 16, PdfSharp.Drawing.XFontStyleEx.Regular, options)
+        Dim timesFontv26 As PdfSharp.Drawing.XFont = New PdfSharp.Drawing.XFont("Verdana", 26, PdfSharp.Drawing.XFontStyleEx.Regular, options)
 
-        Dim timesFontvb7 As PdfSharp.Drawing.XFont = New PdfSharp.Drawing.XFont("Verdana", 7, PdfSharp.Drawing.XFontStyle.Bold, options)
-        Dim timesFontvb8 As PdfSharp.Drawing.XFont = New PdfSharp.Drawing.XFont("Verdana", 8, PdfSharp.Drawing.XFontStyle.Bold, options)
+        Dim timesFontvb7 As PdfSharp.Drawing.XFont = New PdfSharp.Drawing.XFont("Verdana", 7, PdfSharp.Drawing.XFontStyleEx.Bold, options)
+        Dim timesFontvb8 As PdfSharp.Drawing.XFont = New PdfSharp.Drawing.XFont("Verdana", 8, PdfSharp.Drawing.XFontStyleEx.Bold, options)
 
         Dim timesFont As PdfSharp.Drawing.XFont = timesFont12
         ' These strings hold numbers and are converted back wherever they are added to
@@ -848,7 +848,7 @@ Public Class Form1
         ' With no document loaded, the name falls back to the current time as HHmmss. That value
         ' stays in nazwa_pliku, so later exports reuse it until the next import or Czyść.
         If Len(nazwa_pliku) = 0 Then
-            nazwa_pliku = Format(Now, "HHmmss")
+            nazwa_pliku = Strings.Format(Now, "HHmmss")
         End If
         Dim filename As String = Convert.ToString(nazwa_pliku & ".pdf")
         'Deleting a dupplicate file if it already exists
