@@ -705,6 +705,8 @@ Public Class Form1
         pdfPage.Orientation = PdfSharp.PageOrientation.Portrait
         Dim graph As PdfSharp.Drawing.XGraphics = PdfSharp.Drawing.XGraphics.FromPdfPage(pdfPage)
 
+        ' Without the Windows fonts, Arial and Verdana fall back to the fonts that PDFsharp ships.
+        PdfSharp.Fonts.GlobalFontSettings.FallbackFontResolver = New PdfSharp.Snippets.Font.FailsafeFontResolver()
         ' Unicode encoding with automatic embedding lets Polish letters such as the Ó in
         ' "ZAMÓWIENIE" render in the PDF.
         Dim options As PdfSharp.Drawing.XPdfFontOptions = New PdfSharp.Drawing.XPdfFontOptions(PdfSharp.Pdf.PdfFontEncoding.Unicode, PdfSharp.Pdf.PdfFontEmbedding.Automatic)
