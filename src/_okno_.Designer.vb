@@ -57,7 +57,7 @@ Partial Class _okno_
         Me.MaximizeBox = False
         Me.MinimizeBox = False
         Me.Name = "_okno_"
-        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "Komunikat"
         Me.ResumeLayout(False)
 
