@@ -23,9 +23,9 @@ Public Class ExportTests
     <Fact>
     Public Sub PcMarketSumsRatesAndReadsBack()
         Dim juice As String() = {"Sok", "3.0000", "2.00", "2.46", "6.00", "1.38", "7.38", "23"}
-        Dim bread As String() = {"Chleb", "2.5000", "4.00", "4.32", "10.00", "0.80", "10.80", "8"}
+        Dim roll As String() = {"Bulka", "2.5000", "4.00", "4.32", "10.00", "0.80", "10.80", "8"}
         Dim water As String() = {"Woda", "6.0000", "1.00", "1.23", "6.00", "1.38", "7.38", "23"}
-        Run("ReadCSVfileWithDQ", Epp("20240129000000", juice, water, bread))
+        Run("ReadCSVfileWithDQ", Epp("20240129000000", juice, water, roll))
         Assert.Equal("Powstał plik: FV_12_A.txt", Dialog(Sub() f.Button4.PerformClick()))
 
         Dim lines As String() = Exported("FV_12_A.txt")
