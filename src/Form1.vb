@@ -381,8 +381,9 @@ Public Class Form1
                 If zawartosc = True Then
                     If temp1.Count > 10 Then
                         DataGridView1.Rows.Add()
-                        ' Content fields by position: 10 quantity, 12 net price, 14 gross price,
-                        ' 16 net value, 17 VAT value, 18 gross value.
+                        ' Content fields by position: 2 product code, 10 quantity, 12 net price,
+                        ' 14 gross price, 16 net value, 17 VAT value, 18 gross value.
+                        DataGridView1.Rows(DataGridView1.RowCount - 1).Cells(1).Value = temp1(2).ToString
                         DataGridView1.Rows(DataGridView1.RowCount - 1).Cells(6).Value = temp1(10).ToString
                         DataGridView1.Rows(DataGridView1.RowCount - 1).Cells(7).Value = temp1(12).ToString
                         DataGridView1.Rows(DataGridView1.RowCount - 1).Cells(9).Value = temp1(14).ToString
@@ -396,17 +397,19 @@ Public Class Form1
                 End If
                 If towary = True Then
                     If temp1.Count > 10 Then
-                        ' Goods lines fill columns 0-5 of rows that the ZAWARTOSC section already
-                        ' created, matched by position: the n-th goods line goes to the n-th
-                        ' content row. TOWARY must therefore follow ZAWARTOSC and have no more
-                        ' lines than it, or Rows(licznik) is out of range.
-                        DataGridView1.Rows(licznik).Cells(0).Value = (licznik + 1).ToString
-                        DataGridView1.Rows(licznik).Cells(1).Value = temp1(1).ToString
-                        DataGridView1.Rows(licznik).Cells(2).Value = temp1(4).ToString
-                        DataGridView1.Rows(licznik).Cells(3).Value = temp1(2).ToString
-                        DataGridView1.Rows(licznik).Cells(4).Value = temp1(9).ToString
-                        DataGridView1.Rows(licznik).Cells(5).Value = temp1(10).ToString
-                        licznik = licznik + 1
+                        ' Goods lines fill columns 0-5 of every row that the ZAWARTOSC section
+                        ' already created with the same product code, so one product may stand on
+                        ' several content rows. TOWARY must therefore follow ZAWARTOSC.
+                        For Each wiersz As DataGridViewRow In DataGridView1.Rows
+                            If Convert.ToString(wiersz.Cells(1).Value) <> temp1(1).ToString Then Continue For
+                            licznik = wiersz.Index
+                            DataGridView1.Rows(licznik).Cells(0).Value = (licznik + 1).ToString
+                            DataGridView1.Rows(licznik).Cells(1).Value = temp1(1).ToString
+                            DataGridView1.Rows(licznik).Cells(2).Value = temp1(4).ToString
+                            DataGridView1.Rows(licznik).Cells(3).Value = temp1(2).ToString
+                            DataGridView1.Rows(licznik).Cells(4).Value = temp1(9).ToString
+                            DataGridView1.Rows(licznik).Cells(5).Value = temp1(10).ToString
+                        Next
                     End If
                 End If
             Else
@@ -472,28 +475,34 @@ Public Class Form1
         Dim il As Int16 = Convert.ToInt16(DataGridView1.RowCount)
         Dim i As Integer
         Dim ilosc, nazwa_tow, data, w1n, w2, kod_m, vat, podatek0 As String
-        For i = 0 To il - 1
-            podatek0 = Convert.ToString(DataGridView1.Rows(i).Cells("jm").Value)
-            ' nazwa must be set on every row, because Value.ToString is called on it directly.
-            ' Semicolons are removed so the name cannot split the field.
-            nazwa_tow = DataGridView1.Rows(i).Cells("nazwa").Value.ToString.Replace(";", "")
-            vat = Convert.ToString(Convert.ToString(DataGridView1.Rows(i).Cells("podatek0").Value))
-            ilosc = Convert.ToString(DataGridView1.Rows(i).Cells("ilosc").Value)
-            w1n = Convert.ToString(DataGridView1.Rows(i).Cells("netto").Value)
-            kod_m = Convert.ToString(Convert.ToString(DataGridView1.Rows(i).Cells("ean").Value))
-            data = "0"
-            If IsNumeric(vat) Then data = vat
-            If IsNumeric(ilosc) Then
-                ' Whole quantities lose their decimals: "5,00" becomes "5", while "2,5" stays and
-                ' is later written as "2.5".
-                If Convert.ToDouble(ilosc) = Int(Convert.ToDouble(ilosc)) Then
-                    ilosc = Convert.ToString(Int(Convert.ToDouble(ilosc)))
+        Try
+            For i = 0 To il - 1
+                podatek0 = Convert.ToString(DataGridView1.Rows(i).Cells("jm").Value)
+                ' nazwa must be set on every row, because Value.ToString is called on it directly.
+                ' Semicolons are removed so the name cannot split the field.
+                nazwa_tow = DataGridView1.Rows(i).Cells("nazwa").Value.ToString.Replace(";", "")
+                vat = Convert.ToString(Convert.ToString(DataGridView1.Rows(i).Cells("podatek0").Value))
+                ilosc = Convert.ToString(DataGridView1.Rows(i).Cells("ilosc").Value)
+                w1n = Convert.ToString(DataGridView1.Rows(i).Cells("netto").Value)
+                kod_m = Convert.ToString(Convert.ToString(DataGridView1.Rows(i).Cells("ean").Value))
+                data = "0"
+                If IsNumeric(vat) Then data = vat
+                If IsNumeric(ilosc) Then
+                    ' Whole quantities lose their decimals: "5,00" becomes "5", while "2,5" stays and
+                    ' is later written as "2.5".
+                    If Convert.ToDouble(ilosc) = Int(Convert.ToDouble(ilosc)) Then
+                        ilosc = Convert.ToString(Int(Convert.ToDouble(ilosc)))
+                    End If
                 End If
-            End If
-            w2 = ""
-            ' Field order: EAN; quantity; net price; name; VAT rate; empty; unit; document number.
-            txt1.WriteLine(kod_m & ";" & przecinek_na_kropka(ilosc) & ";" & przecinek_na_kropka(w1n) & ";" & nazwa_tow & ";" & vat & ";" & w2 & ";" & podatek0 & ";" & numer_fv)
-        Next i
+                w2 = ""
+                ' Field order: EAN; quantity; net price; name; VAT rate; empty; unit; document number.
+                txt1.WriteLine(kod_m & ";" & przecinek_na_kropka(ilosc) & ";" & przecinek_na_kropka(w1n) & ";" & nazwa_tow & ";" & vat & ";" & w2 & ";" & podatek0 & ";" & numer_fv)
+            Next i
+        Catch
+            ' The file is closed before the error goes on, so it is not left open and locked.
+            txt1.Close()
+            Throw
+        End Try
         txt1.Close()
         _okno_.Label1.Text = "Powstał plik: " & nazwa_pliku & ".txt"
         _okno_.ShowDialog()
@@ -523,7 +532,7 @@ Public Class Form1
         txt1.WriteLine("TypDok:FAKTURA")
         txt1.WriteLine("NrDok:" & numer_fv)
         txt1.WriteLine("Data:" & data_fv)
-        txt1.WriteLine("TerminPLatn:")
+        txt1.WriteLine("TerminPlatn:" & termin_plat)
         txt1.WriteLine("IndeksCentralny:SWW")
         txt1.WriteLine("NazwaWystawcy:Firma Handlowa Przykład")
         txt1.WriteLine("AdresWystawcy:00-950 Przykładowo Testowa 1")
@@ -545,43 +554,49 @@ Public Class Form1
         txt1.WriteLine("TelefonOdbiorcy:")
         txt1.WriteLine("NrOdbiorcyWSieciSklepow:")
         txt1.WriteLine("IloscLinii:" & il.ToString)
-        For i = 0 To il - 1
-            kod_m = Convert.ToString(DataGridView1.Rows(i).Cells("jm").Value)
-            nazwa_tow = DataGridView1.Rows(i).Cells("nazwa").Value.ToString.Replace(";", "")
-            podatek0 = Convert.ToString(Convert.ToString(DataGridView1.Rows(i).Cells("podatek0").Value))
-            ilosc = Convert.ToString(DataGridView1.Rows(i).Cells("ilosc").Value)
-            w2 = Convert.ToString(DataGridView1.Rows(i).Cells("netto").Value)
-            ean = Convert.ToString(Convert.ToString(DataGridView1.Rows(i).Cells("ean").Value))
-            w1 = Convert.ToString(DataGridView1.Rows(i).Cells("wnetto").Value)
-            w3 = Convert.ToString(DataGridView1.Rows(i).Cells("wvat").Value)
-            w4 = Convert.ToString(DataGridView1.Rows(i).Cells("wbrutto").Value)
-            If podatek0 = "23" Then
-                suma_net23 = suma_net23 + Convert.ToDouble(w1.Replace(".", ","))
-                suma_vat23 = suma_vat23 + Convert.ToDouble(w3.Replace(".", ","))
-            End If
-            If podatek0 = "8" Then
-                suma_net8 = suma_net8 + Convert.ToDouble(w1.Replace(".", ","))
-                suma_vat8 = suma_vat8 + Convert.ToDouble(w3.Replace(".", ","))
-            End If
-            If podatek0 = "5" Then
-                suma_net5 = suma_net5 + Convert.ToDouble(w1.Replace(".", ","))
-                suma_vat5 = suma_vat5 + Convert.ToDouble(w3.Replace(".", ","))
-            End If
-            ' w4 is converted on every row, so wbrutto must hold a number on every row. w1 and w3
-            ' need to be numbers only on rows whose rate is 23, 8 or 5.
-            wartosc_brutto = wartosc_brutto + Convert.ToDouble(w4.Replace(".", ","))
-            vat = "0"
-            If IsNumeric(podatek0) Then vat = podatek0
-            If IsNumeric(ilosc) Then
-                If Convert.ToDouble(ilosc) = Int(Convert.ToDouble(ilosc)) Then
-                    ilosc = Convert.ToString(Int(Convert.ToDouble(ilosc)))
+        Try
+            For i = 0 To il - 1
+                kod_m = Convert.ToString(DataGridView1.Rows(i).Cells("jm").Value)
+                nazwa_tow = DataGridView1.Rows(i).Cells("nazwa").Value.ToString.Replace(";", "")
+                podatek0 = Convert.ToString(Convert.ToString(DataGridView1.Rows(i).Cells("podatek0").Value))
+                ilosc = Convert.ToString(DataGridView1.Rows(i).Cells("ilosc").Value)
+                w2 = Convert.ToString(DataGridView1.Rows(i).Cells("netto").Value)
+                ean = Convert.ToString(Convert.ToString(DataGridView1.Rows(i).Cells("ean").Value))
+                w1 = Convert.ToString(DataGridView1.Rows(i).Cells("wnetto").Value)
+                w3 = Convert.ToString(DataGridView1.Rows(i).Cells("wvat").Value)
+                w4 = Convert.ToString(DataGridView1.Rows(i).Cells("wbrutto").Value)
+                If podatek0 = "23" Then
+                    suma_net23 = suma_net23 + Convert.ToDouble(w1.Replace(".", ","))
+                    suma_vat23 = suma_vat23 + Convert.ToDouble(w3.Replace(".", ","))
                 End If
-            End If
-            ' Tag names, including the "n" after Cena{ and Wartosc{, must match the ones
-            ' ReadTXTfile looks for, so the file can be read back. The line has 10 closing braces,
-            ' which Split turns into 11 pieces, and that passes the "> 10" check there.
-            txt1.WriteLine("Linia:" & "Nazwa{" & Trim(nazwa_tow) & "}" & "Kod{" & ean & "}" & "Sww{" & "}" & "PKWiU{" & "}" & "Vat{" & podatek0 & "}" & "Jm{" & kod_m & "}" & "Ilosc{" & ilosc & "}" & "Cena{n" & w2 & "}" & "Wartosc{n" & w1 & "}" & "CenaSp{n" & w4 & "}")
-        Next i
+                If podatek0 = "8" Then
+                    suma_net8 = suma_net8 + Convert.ToDouble(w1.Replace(".", ","))
+                    suma_vat8 = suma_vat8 + Convert.ToDouble(w3.Replace(".", ","))
+                End If
+                If podatek0 = "5" Then
+                    suma_net5 = suma_net5 + Convert.ToDouble(w1.Replace(".", ","))
+                    suma_vat5 = suma_vat5 + Convert.ToDouble(w3.Replace(".", ","))
+                End If
+                ' w4 is converted on every row, so wbrutto must hold a number on every row. w1 and w3
+                ' need to be numbers only on rows whose rate is 23, 8 or 5.
+                wartosc_brutto = wartosc_brutto + Convert.ToDouble(w4.Replace(".", ","))
+                vat = "0"
+                If IsNumeric(podatek0) Then vat = podatek0
+                If IsNumeric(ilosc) Then
+                    If Convert.ToDouble(ilosc) = Int(Convert.ToDouble(ilosc)) Then
+                        ilosc = Convert.ToString(Int(Convert.ToDouble(ilosc)))
+                    End If
+                End If
+                ' Tag names, including the "n" after Cena{ and Wartosc{, must match the ones
+                ' ReadTXTfile looks for, so the file can be read back. The line has 10 closing braces,
+                ' which Split turns into 11 pieces, and that passes the "> 10" check there.
+                txt1.WriteLine("Linia:" & "Nazwa{" & Trim(nazwa_tow) & "}" & "Kod{" & ean & "}" & "Sww{" & "}" & "PKWiU{" & "}" & "Vat{" & podatek0 & "}" & "Jm{" & kod_m & "}" & "Ilosc{" & ilosc & "}" & "Cena{n" & w2 & "}" & "Wartosc{n" & w1 & "}" & "CenaSp{n" & w4 & "}")
+            Next i
+        Catch
+            ' The file is closed before the error goes on, so it is not left open and locked.
+            txt1.Close()
+            Throw
+        End Try
         ' SumaVat is computed from the net sum times the rate, not from the summed wvat values.
         ' Example: SumaNet 100.00 at 23 gives SumaVat 23.00. A rate line is written only when its
         ' net sum is above zero. Rates other than 23, 8 and 5 count only toward wartosc_brutto.
@@ -613,27 +628,33 @@ Public Class Form1
         txt1.WriteLine("[POZYCJE](INDEKS|IL_OPK_ZB|ILOSC|CENA_N|VAT|J_M|OPAKOWANIE|KOD_KR|WARTOSC_N|NAZWA|SWW|INDEKS_ODB|CENA_DET|IL_W_DISP)")
         Dim i As Integer
         Dim ilosc, nazwa_tow, kod, data, w1n, w2, kod_m, vat, ean, w1 As String
-        For i = 0 To il - 1
-            kod = Convert.ToString(DataGridView1.Rows(i).Cells("indeks").Value)
-            kod_m = Convert.ToString(DataGridView1.Rows(i).Cells("jm").Value)
-            nazwa_tow = DataGridView1.Rows(i).Cells("nazwa").Value.ToString.Replace(";", "")
-            vat = Convert.ToString(Convert.ToString(DataGridView1.Rows(i).Cells("podatek0").Value))
-            ilosc = Convert.ToString(DataGridView1.Rows(i).Cells("ilosc").Value)
-            w1n = Convert.ToString(DataGridView1.Rows(i).Cells("netto").Value)
-            ean = Convert.ToString(Convert.ToString(DataGridView1.Rows(i).Cells("ean").Value))
-            w1 = Convert.ToString(DataGridView1.Rows(i).Cells("wnetto").Value)
-            data = "0"
-            If IsNumeric(vat) Then data = vat
-            If IsNumeric(ilosc) Then
-                If Convert.ToDouble(ilosc) = Int(Convert.ToDouble(ilosc)) Then
-                    ilosc = Convert.ToString(Int(Convert.ToDouble(ilosc)))
+        Try
+            For i = 0 To il - 1
+                kod = Convert.ToString(DataGridView1.Rows(i).Cells("indeks").Value)
+                kod_m = Convert.ToString(DataGridView1.Rows(i).Cells("jm").Value)
+                nazwa_tow = DataGridView1.Rows(i).Cells("nazwa").Value.ToString.Replace(";", "")
+                vat = Convert.ToString(Convert.ToString(DataGridView1.Rows(i).Cells("podatek0").Value))
+                ilosc = Convert.ToString(DataGridView1.Rows(i).Cells("ilosc").Value)
+                w1n = Convert.ToString(DataGridView1.Rows(i).Cells("netto").Value)
+                ean = Convert.ToString(Convert.ToString(DataGridView1.Rows(i).Cells("ean").Value))
+                w1 = Convert.ToString(DataGridView1.Rows(i).Cells("wnetto").Value)
+                data = "0"
+                If IsNumeric(vat) Then data = vat
+                If IsNumeric(ilosc) Then
+                    If Convert.ToDouble(ilosc) = Int(Convert.ToDouble(ilosc)) Then
+                        ilosc = Convert.ToString(Int(Convert.ToDouble(ilosc)))
+                    End If
                 End If
-            End If
-            w2 = ""
-            ' 14 fields, one per name in the [POZYCJE] header. IL_OPK_ZB is always 1; OPAKOWANIE,
-            ' SWW and the last three fields are empty.
-            txt1.WriteLine(kod & "|1|" & przecinek_na_kropka(ilosc) & "|" & przecinek_na_kropka(w1n) & "|" & vat & "|" & kod_m & "||" & ean & "|" & przecinek_na_kropka(w1) & "|" & nazwa_tow & "|" & w2 & "|||")
-        Next
+                w2 = ""
+                ' 14 fields, one per name in the [POZYCJE] header. IL_OPK_ZB is always 1; OPAKOWANIE,
+                ' SWW and the last three fields are empty.
+                txt1.WriteLine(kod & "|1|" & przecinek_na_kropka(ilosc) & "|" & przecinek_na_kropka(w1n) & "|" & vat & "|" & kod_m & "||" & ean & "|" & przecinek_na_kropka(w1) & "|" & nazwa_tow & "|" & w2 & "|||")
+            Next
+        Catch
+            ' The file is closed before the error goes on, so it is not left open and locked.
+            txt1.Close()
+            Throw
+        End Try
         txt1.Close()
         _okno_.Label1.Text = "Powstał plik: " & nazwa_pliku & ".fs2"
         _okno_.ShowDialog()

@@ -10,11 +10,12 @@ Public Class ImportTests
 
     <Fact>
     Public Sub EppImportFillsTheGridAndLabels()
-        Run("ReadCSVfileWithDQ", Epp("20240129000000", Milk, Bread))
+        Run("ReadCSVfileWithDQ", Epp("20240129000000", Milk, Bread, Milk))
 
-        Assert.Equal(2, f.DataGridView1.RowCount)
+        Assert.Equal(3, f.DataGridView1.RowCount)
         Assert.Equal({"1", "IDX1", "Mleko, 2%", "5900000000000", "szt", "23", "5.0000", "10.00", "2.30", "12.30", "50.00", "11.50", "61.50"}, Cells(0))
         Assert.Equal({"2", "IDX2", "Chleb żytni", "5900000000001", "szt", "8"}, Cells(1).Take(6))
+        Assert.Equal({"3", "IDX1", "Mleko, 2%", "5900000000000", "szt", "23"}, Cells(2).Take(6))
         Assert.Equal({"Sklep Zażółć", "30-001 Kraków Długa 5", "123-456-78-90", "FV/12/A"}, Labels())
         Assert.Equal("15.01.2024", Field("data_fv"))
         Assert.Equal("29.01.2024", Field("termin_plat"))

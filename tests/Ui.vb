@@ -75,15 +75,17 @@ Public MustInherit Class FormTest
 
     ''' <summary>
     ''' Writes invoice FV/12/A of 15.01.2024 as EPP and returns its path. Each item is name,
-    ''' quantity, net price, gross price, net value, vat value, gross value, rate.
+    ''' quantity, net price, gross price, net value, vat value, gross value, rate; an item given
+    ''' twice is one product (one TOWARY line) on two content lines.
     ''' </summary>
     Protected Function Epp(deadline As String, ParamArray items()() As String) As String
+        Dim goods = items.Distinct().ToList()
         Dim l As New List(Of String) From {"[INFO]", Fields(5, 0, "1.05"), "", "[NAGLOWEK]",
             Fields(62, 4, "FV/12/A", 13, "Sklep Zażółć", 14, "Kraków", 15, "30-001", 16, "Długa 5", 17, "123-456-78-90", 21, "20240115120000", 29, "123.00", 34, deadline),
             "", "[ZAWARTOSC]"}
-        l.AddRange(items.Select(Function(it) Fields(19, 10, it(1), 12, it(2), 14, it(3), 16, it(4), 17, it(5), 18, it(6))))
+        l.AddRange(items.Select(Function(it) Fields(19, 2, "IDX" & goods.IndexOf(it) + 1, 10, it(1), 12, it(2), 14, it(3), 16, it(4), 17, it(5), 18, it(6))))
         l.AddRange({"", "[NAGLOWEK]", """TOWARY""", "", "[ZAWARTOSC]"})
-        l.AddRange(items.Select(Function(it, i) Fields(12, 1, "IDX" & i + 1, 2, "590000000000" & i, 4, it(0), 9, "szt", 10, it(7))))
+        l.AddRange(goods.Select(Function(it, i) Fields(12, 1, "IDX" & i + 1, 2, "590000000000" & i, 4, it(0), 9, "szt", 10, it(7))))
         Return Write("faktura.epp", String.Join(vbCrLf, l) & vbCrLf, Encoding.Default)
     End Function
 
