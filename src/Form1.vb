@@ -298,7 +298,6 @@ Public Class Form1
         Dim nn As Int32
         Dim tablica_linijka() As String
         Dim temp1() As String
-        Dim licznik As Integer = 0
         Dim ConfigFileContents As String = My.Computer.FileSystem.ReadAllText(filename, System.Text.Encoding.Default)
 
         If ConfigFileContents.Trim = "" Then
@@ -402,13 +401,12 @@ Public Class Form1
                         ' several content rows. TOWARY must therefore follow ZAWARTOSC.
                         For Each wiersz As DataGridViewRow In DataGridView1.Rows
                             If Convert.ToString(wiersz.Cells(1).Value) <> temp1(1).ToString Then Continue For
-                            licznik = wiersz.Index
-                            DataGridView1.Rows(licznik).Cells(0).Value = (licznik + 1).ToString
-                            DataGridView1.Rows(licznik).Cells(1).Value = temp1(1).ToString
-                            DataGridView1.Rows(licznik).Cells(2).Value = temp1(4).ToString
-                            DataGridView1.Rows(licznik).Cells(3).Value = temp1(2).ToString
-                            DataGridView1.Rows(licznik).Cells(4).Value = temp1(9).ToString
-                            DataGridView1.Rows(licznik).Cells(5).Value = temp1(10).ToString
+                            wiersz.Cells(0).Value = (wiersz.Index + 1).ToString
+                            wiersz.Cells(1).Value = temp1(1).ToString
+                            wiersz.Cells(2).Value = temp1(4).ToString
+                            wiersz.Cells(3).Value = temp1(2).ToString
+                            wiersz.Cells(4).Value = temp1(9).ToString
+                            wiersz.Cells(5).Value = temp1(10).ToString
                         Next
                     End If
                 End If
