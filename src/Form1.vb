@@ -233,14 +233,14 @@ Public Class Form1
                 If temp1.Count > 10 Then
                     DataGridView1.Rows.Add()
                     DataGridView1.Rows(licznik).Cells(0).Value = (licznik + 1).ToString
-                    DataGridView1.Rows(licznik).Cells(1).Value = trimyy(tablica_linijka(nn).ToString, "TowId{")
-                    DataGridView1.Rows(licznik).Cells(2).Value = trimyy(tablica_linijka(nn).ToString, "Nazwa{")
-                    DataGridView1.Rows(licznik).Cells(3).Value = trimyy(tablica_linijka(nn).ToString, "Kod{")
-                    DataGridView1.Rows(licznik).Cells(4).Value = trimyy(tablica_linijka(nn).ToString, "Jm{")
-                    DataGridView1.Rows(licznik).Cells(5).Value = trimyy(tablica_linijka(nn).ToString, "Vat{")
-                    DataGridView1.Rows(licznik).Cells(6).Value = trimyy(tablica_linijka(nn).ToString, "Ilosc{")
-                    DataGridView1.Rows(licznik).Cells(7).Value = trimyy(tablica_linijka(nn).ToString, "Cena{n")
-                    DataGridView1.Rows(licznik).Cells(10).Value = trimyy(tablica_linijka(nn).ToString, "Wartosc{n")
+                    DataGridView1.Rows(licznik).Cells(1).Value = wartosc_znacznika(tablica_linijka(nn).ToString, "TowId{")
+                    DataGridView1.Rows(licznik).Cells(2).Value = wartosc_znacznika(tablica_linijka(nn).ToString, "Nazwa{")
+                    DataGridView1.Rows(licznik).Cells(3).Value = wartosc_znacznika(tablica_linijka(nn).ToString, "Kod{")
+                    DataGridView1.Rows(licznik).Cells(4).Value = wartosc_znacznika(tablica_linijka(nn).ToString, "Jm{")
+                    DataGridView1.Rows(licznik).Cells(5).Value = wartosc_znacznika(tablica_linijka(nn).ToString, "Vat{")
+                    DataGridView1.Rows(licznik).Cells(6).Value = wartosc_znacznika(tablica_linijka(nn).ToString, "Ilosc{")
+                    DataGridView1.Rows(licznik).Cells(7).Value = wartosc_znacznika(tablica_linijka(nn).ToString, "Cena{n")
+                    DataGridView1.Rows(licznik).Cells(10).Value = wartosc_znacznika(tablica_linijka(nn).ToString, "Wartosc{n")
                     licznik = licznik + 1
                 End If
             Else
@@ -256,14 +256,14 @@ Public Class Form1
     End Function
 
 
-    Public Function trimyy(ccc, con)
+    Public Function wartosc_znacznika(tekst, znacznik)
         Dim c As String = ""
-        If Len(ccc) > 0 And ccc.ToString.Contains(con) Then
+        If Len(tekst) > 0 And tekst.ToString.Contains(znacznik) Then
             ' Mid is 1-based and IndexOf is 0-based, hence the +1. Example: "Jm{szt}Vat{23}" with
-            ' con "Vat{" gives IndexOf 7 and a start of 12, which yields "23}" and then "23". Each
+            ' the tag "Vat{" gives IndexOf 7 and a start of 12, which yields "23}" and then "23". Each
             ' tag must be followed by a closing brace, or the length passed to Mid becomes -1. If
             ' the tag is absent, the result is "".
-            c = Mid(ccc, ccc.ToString.IndexOf(con) + Len(con) + 1, Len(ccc))
+            c = Mid(tekst, tekst.ToString.IndexOf(znacznik) + Len(znacznik) + 1, Len(tekst))
             c = Mid(c, 1, c.ToString.IndexOf("}"))
 
         End If
@@ -274,10 +274,10 @@ Public Class Form1
     ''' Returns everything after the first "{", including any closing brace. Example: "Vat{23}"
     ''' gives "23}".
     ''' </summary>
-    Public Function trimxx(ccc)
+    Public Function po_klamrze(tekst)
         Dim c As String = ""
-        If Len(ccc) > 0 And ccc.ToString.Contains("{") Then
-            c = Mid(ccc, ccc.ToString.IndexOf("{") + 2, Len(ccc))
+        If Len(tekst) > 0 And tekst.ToString.Contains("{") Then
+            c = Mid(tekst, tekst.ToString.IndexOf("{") + 2, Len(tekst))
         End If
         Return c
     End Function
@@ -661,12 +661,12 @@ Public Class Form1
     ''' Replaces every comma with a dot, for example "12,50" to "12.50". Nothing gives "", because
     ''' Len of Nothing is 0.
     ''' </summary>
-    Public Function przecinek_na_kropka(ccc)
+    Public Function przecinek_na_kropka(tekst)
         Dim c As String = ""
         Dim i As Int16 = 0
         Dim ch As String = ""
-        For i = 1 To Len(ccc)
-            ch = Mid(ccc, i, 1)
+        For i = 1 To Len(tekst)
+            ch = Mid(tekst, i, 1)
             Select Case ch
                 Case ","
                     ch = "."
