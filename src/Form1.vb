@@ -68,13 +68,13 @@ Public Class Form1
 
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
-        OpenFileDialog1.InitialDirectory = Convert.ToString(Application.StartupPath)
+        OpenFileDialog1.InitialDirectory = Application.StartupPath
         OpenFileDialog1.Filter = "Pliki (*.epp)|*.epp"
         OpenFileDialog1.Title = "Faktura w formacie EPP"
         OpenFileDialog1.FileName = ""
         Dim Path As String = ""
         If OpenFileDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
-            Path = Convert.ToString(OpenFileDialog1.FileName)  'Choose the file name
+            Path = OpenFileDialog1.FileName  'Choose the file name
             If Len(Path) = 0 Then
                 Exit Sub
             Else
@@ -85,13 +85,13 @@ Public Class Form1
         End If
     End Sub
     Private Sub Button6_Click(sender As Object, e As EventArgs) Handles Button6.Click
-        OpenFileDialog2.InitialDirectory = Convert.ToString(Application.StartupPath)
+        OpenFileDialog2.InitialDirectory = Application.StartupPath
         OpenFileDialog2.Filter = "Pliki (*.txt)|*.txt"
         OpenFileDialog2.Title = "Zamówienie PC-MARKET"
         OpenFileDialog2.FileName = ""
         Dim Path As String = ""
         If OpenFileDialog2.ShowDialog = Windows.Forms.DialogResult.OK Then
-            Path = Convert.ToString(OpenFileDialog2.FileName)  'Choose the file name
+            Path = OpenFileDialog2.FileName  'Choose the file name
             If Len(Path) = 0 Then
                 Exit Sub
             Else
@@ -103,13 +103,13 @@ Public Class Form1
     End Sub
 
     Private Sub Button8_Click(sender As Object, e As EventArgs) Handles Button8.Click
-        OpenFileDialog1.InitialDirectory = Convert.ToString(Application.StartupPath)
+        OpenFileDialog1.InitialDirectory = Application.StartupPath
         OpenFileDialog1.Filter = "Pliki (*.epp)|*.epp|Pliki (*.csv)|*.csv|Wszystkie pliki|*.*"
         OpenFileDialog1.Title = "Faktura w formacie CSV"
         OpenFileDialog1.FileName = ""
         Dim Path As String = ""
         If OpenFileDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
-            Path = Convert.ToString(OpenFileDialog1.FileName)  'Choose the file name
+            Path = OpenFileDialog1.FileName  'Choose the file name
             If Len(Path) = 0 Then
                 Exit Sub
             Else
@@ -181,26 +181,26 @@ Public Class Form1
             ' Keys are matched anywhere in the line with Contains, and Replace removes every
             ' occurrence of the key. The issuer (Wystawca) fields of the order are stored in the
             ' odbiorca variables, which the labels and exports show.
-            If tablica_linijka(nn).Contains("NazwaWystawcy:") Then nazwa_odbiorcy = tablica_linijka(nn).ToString.Replace("NazwaWystawcy:", "")
+            If tablica_linijka(nn).Contains("NazwaWystawcy:") Then nazwa_odbiorcy = tablica_linijka(nn).Replace("NazwaWystawcy:", "")
             If tablica_linijka(nn).Contains("AdresWystawcy:") Then
                 miasto_odbiorcy = ""
-                kod_odbiorcy = tablica_linijka(nn).ToString.Replace("AdresWystawcy:", "")
+                kod_odbiorcy = tablica_linijka(nn).Replace("AdresWystawcy:", "")
                 ulica_odbiorcy = ""
             End If
             If tablica_linijka(nn).Contains("NrZamowien:") Then
-                nazwa_pliku = wytnij_znaki(tablica_linijka(nn).ToString.Replace("NrZamowien:", ""), "\/:*?""<>|")
-                numer_fv = tablica_linijka(nn).ToString.Replace("NrZamowien:", "")
+                nazwa_pliku = wytnij_znaki(tablica_linijka(nn).Replace("NrZamowien:", ""), "\/:*?""<>|")
+                numer_fv = tablica_linijka(nn).Replace("NrZamowien:", "")
             End If
             ' A NrZamowien line always overwrites the number. NrDok is used only while no file
             ' name has been set, so NrZamowien takes precedence whenever it has a value.
             If tablica_linijka(nn).Contains("NrDok:") And nazwa_pliku = "" Then
-                nazwa_pliku = wytnij_znaki(tablica_linijka(nn).ToString.Replace("NrDok:", ""), "\/:*?""<>|")
-                numer_fv = tablica_linijka(nn).ToString.Replace("NrDok:", "")
+                nazwa_pliku = wytnij_znaki(tablica_linijka(nn).Replace("NrDok:", ""), "\/:*?""<>|")
+                numer_fv = tablica_linijka(nn).Replace("NrDok:", "")
             End If
             If tablica_linijka(nn).ToUpper.Contains("NIPWYSTAWCY:") Then nip_odbiorcy = tablica_linijka(nn).ToUpper.Replace("NIPWYSTAWCY:", "")
-            If tablica_linijka(nn).Contains("Data:") Then data_fv = tablica_linijka(nn).ToString.Replace("Data:", "")
-            If tablica_linijka(nn).Contains("TerminPlatn:") Then termin_plat = tablica_linijka(nn).ToString.Replace("TerminPlatn:", "")
-            If tablica_linijka(nn).Contains("DoZaplaty:") Then dozaplaty = tablica_linijka(nn).ToString.Replace("DoZaplaty:", "")
+            If tablica_linijka(nn).Contains("Data:") Then data_fv = tablica_linijka(nn).Replace("Data:", "")
+            If tablica_linijka(nn).Contains("TerminPlatn:") Then termin_plat = tablica_linijka(nn).Replace("TerminPlatn:", "")
+            If tablica_linijka(nn).Contains("DoZaplaty:") Then dozaplaty = tablica_linijka(nn).Replace("DoZaplaty:", "")
 
             If tablica_linijka(nn).Contains("Linia:") Then
                 Dim chars As Char() = tablica_linijka(nn).ToCharArray
@@ -233,14 +233,14 @@ Public Class Form1
                 If temp1.Count > 10 Then
                     DataGridView1.Rows.Add()
                     DataGridView1.Rows(licznik).Cells(0).Value = (licznik + 1).ToString
-                    DataGridView1.Rows(licznik).Cells(1).Value = wartosc_znacznika(tablica_linijka(nn).ToString, "TowId{")
-                    DataGridView1.Rows(licznik).Cells(2).Value = wartosc_znacznika(tablica_linijka(nn).ToString, "Nazwa{")
-                    DataGridView1.Rows(licznik).Cells(3).Value = wartosc_znacznika(tablica_linijka(nn).ToString, "Kod{")
-                    DataGridView1.Rows(licznik).Cells(4).Value = wartosc_znacznika(tablica_linijka(nn).ToString, "Jm{")
-                    DataGridView1.Rows(licznik).Cells(5).Value = wartosc_znacznika(tablica_linijka(nn).ToString, "Vat{")
-                    DataGridView1.Rows(licznik).Cells(6).Value = wartosc_znacznika(tablica_linijka(nn).ToString, "Ilosc{")
-                    DataGridView1.Rows(licznik).Cells(7).Value = wartosc_znacznika(tablica_linijka(nn).ToString, "Cena{n")
-                    DataGridView1.Rows(licznik).Cells(10).Value = wartosc_znacznika(tablica_linijka(nn).ToString, "Wartosc{n")
+                    DataGridView1.Rows(licznik).Cells(1).Value = wartosc_znacznika(tablica_linijka(nn), "TowId{")
+                    DataGridView1.Rows(licznik).Cells(2).Value = wartosc_znacznika(tablica_linijka(nn), "Nazwa{")
+                    DataGridView1.Rows(licznik).Cells(3).Value = wartosc_znacznika(tablica_linijka(nn), "Kod{")
+                    DataGridView1.Rows(licznik).Cells(4).Value = wartosc_znacznika(tablica_linijka(nn), "Jm{")
+                    DataGridView1.Rows(licznik).Cells(5).Value = wartosc_znacznika(tablica_linijka(nn), "Vat{")
+                    DataGridView1.Rows(licznik).Cells(6).Value = wartosc_znacznika(tablica_linijka(nn), "Ilosc{")
+                    DataGridView1.Rows(licznik).Cells(7).Value = wartosc_znacznika(tablica_linijka(nn), "Cena{n")
+                    DataGridView1.Rows(licznik).Cells(10).Value = wartosc_znacznika(tablica_linijka(nn), "Wartosc{n")
                     licznik = licznik + 1
                 End If
             Else
@@ -264,7 +264,7 @@ Public Class Form1
             ' tag must be followed by a closing brace, or the length passed to Mid becomes -1. If
             ' the tag is absent, the result is "".
             c = Mid(tekst, tekst.ToString.IndexOf(znacznik) + Len(znacznik) + 1, Len(tekst))
-            c = Mid(c, 1, c.ToString.IndexOf("}"))
+            c = Mid(c, 1, c.IndexOf("}"))
 
         End If
         Return c
@@ -361,16 +361,16 @@ Public Class Form1
                     ' Header fields by position: 4 number, 13 name, 14 city, 15 postal code, 16
                     ' street, 17 NIP, 21 issue date, 29 amount due, 34 payment deadline.
                     If temp1.Count > 28 Then
-                        nazwa_pliku = wytnij_znaki(temp1(4).ToString, "\/:*?""<>|")
-                        numer_fv = temp1(4).ToString
-                        nazwa_odbiorcy = temp1(13).ToString
-                        miasto_odbiorcy = temp1(14).ToString
-                        kod_odbiorcy = temp1(15).ToString
-                        ulica_odbiorcy = temp1(16).ToString
-                        nip_odbiorcy = temp1(17).ToString
-                        data_fv = temp1(21).ToString
-                        dozaplaty = temp1(29).ToString
-                        termin_plat = temp1(34).ToString
+                        nazwa_pliku = wytnij_znaki(temp1(4), "\/:*?""<>|")
+                        numer_fv = temp1(4)
+                        nazwa_odbiorcy = temp1(13)
+                        miasto_odbiorcy = temp1(14)
+                        kod_odbiorcy = temp1(15)
+                        ulica_odbiorcy = temp1(16)
+                        nip_odbiorcy = temp1(17)
+                        data_fv = temp1(21)
+                        dozaplaty = temp1(29)
+                        termin_plat = temp1(34)
                         ' Dates longer than 8 characters are cut to their first 8 (yyyyMMdd) and
                         ' rewritten as dd.MM.yyyy. Shorter values are kept as they are.
                         If Len(data_fv) > 8 Then data_fv = date_to_txt8(Mid(data_fv, 1, 8))
@@ -382,16 +382,16 @@ Public Class Form1
                         DataGridView1.Rows.Add()
                         ' Content fields by position: 2 product code, 10 quantity, 12 net price,
                         ' 14 gross price, 16 net value, 17 VAT value, 18 gross value.
-                        DataGridView1.Rows(DataGridView1.RowCount - 1).Cells(1).Value = temp1(2).ToString
-                        DataGridView1.Rows(DataGridView1.RowCount - 1).Cells(6).Value = temp1(10).ToString
-                        DataGridView1.Rows(DataGridView1.RowCount - 1).Cells(7).Value = temp1(12).ToString
-                        DataGridView1.Rows(DataGridView1.RowCount - 1).Cells(9).Value = temp1(14).ToString
+                        DataGridView1.Rows(DataGridView1.RowCount - 1).Cells(1).Value = temp1(2)
+                        DataGridView1.Rows(DataGridView1.RowCount - 1).Cells(6).Value = temp1(10)
+                        DataGridView1.Rows(DataGridView1.RowCount - 1).Cells(7).Value = temp1(12)
+                        DataGridView1.Rows(DataGridView1.RowCount - 1).Cells(9).Value = temp1(14)
                         If IsNumeric(DataGridView1.Rows(DataGridView1.RowCount - 1).Cells(9).Value.ToString.Replace(".", ",")) And IsNumeric(DataGridView1.Rows(DataGridView1.RowCount - 1).Cells(7).Value.ToString.Replace(".", ",")) Then
-                            DataGridView1.Rows(DataGridView1.RowCount - 1).Cells(8).Value = Format(Convert.ToDouble(DataGridView1.Rows(DataGridView1.RowCount - 1).Cells(9).Value.ToString.Replace(".", ",")) - Convert.ToDouble(DataGridView1.Rows(DataGridView1.RowCount - 1).Cells(7).Value.ToString.Replace(".", ",")), "0.00").ToString.Replace(",", ".")
+                            DataGridView1.Rows(DataGridView1.RowCount - 1).Cells(8).Value = Format(Convert.ToDouble(DataGridView1.Rows(DataGridView1.RowCount - 1).Cells(9).Value.ToString.Replace(".", ",")) - Convert.ToDouble(DataGridView1.Rows(DataGridView1.RowCount - 1).Cells(7).Value.ToString.Replace(".", ",")), "0.00").Replace(",", ".")
                         End If
-                        DataGridView1.Rows(DataGridView1.RowCount - 1).Cells(10).Value = temp1(16).ToString
-                        DataGridView1.Rows(DataGridView1.RowCount - 1).Cells(11).Value = temp1(17).ToString
-                        DataGridView1.Rows(DataGridView1.RowCount - 1).Cells(12).Value = temp1(18).ToString
+                        DataGridView1.Rows(DataGridView1.RowCount - 1).Cells(10).Value = temp1(16)
+                        DataGridView1.Rows(DataGridView1.RowCount - 1).Cells(11).Value = temp1(17)
+                        DataGridView1.Rows(DataGridView1.RowCount - 1).Cells(12).Value = temp1(18)
                     End If
                 End If
                 If towary = True Then
@@ -400,13 +400,13 @@ Public Class Form1
                         ' already created with the same product code, so one product may stand on
                         ' several content rows. TOWARY must therefore follow ZAWARTOSC.
                         For Each wiersz As DataGridViewRow In DataGridView1.Rows
-                            If Convert.ToString(wiersz.Cells(1).Value) <> temp1(1).ToString Then Continue For
+                            If Convert.ToString(wiersz.Cells(1).Value) <> temp1(1) Then Continue For
                             wiersz.Cells(0).Value = (wiersz.Index + 1).ToString
-                            wiersz.Cells(1).Value = temp1(1).ToString
-                            wiersz.Cells(2).Value = temp1(4).ToString
-                            wiersz.Cells(3).Value = temp1(2).ToString
-                            wiersz.Cells(4).Value = temp1(9).ToString
-                            wiersz.Cells(5).Value = temp1(10).ToString
+                            wiersz.Cells(1).Value = temp1(1)
+                            wiersz.Cells(2).Value = temp1(4)
+                            wiersz.Cells(3).Value = temp1(2)
+                            wiersz.Cells(4).Value = temp1(9)
+                            wiersz.Cells(5).Value = temp1(10)
                         Next
                     End If
                 End If
@@ -479,10 +479,10 @@ Public Class Form1
                 ' nazwa must be set on every row, because Value.ToString is called on it directly.
                 ' Semicolons are removed so the name cannot split the field.
                 nazwa_tow = DataGridView1.Rows(i).Cells("nazwa").Value.ToString.Replace(";", "")
-                vat = Convert.ToString(Convert.ToString(DataGridView1.Rows(i).Cells("podatek0").Value))
+                vat = Convert.ToString(DataGridView1.Rows(i).Cells("podatek0").Value)
                 ilosc = Convert.ToString(DataGridView1.Rows(i).Cells("ilosc").Value)
                 w1n = Convert.ToString(DataGridView1.Rows(i).Cells("netto").Value)
-                kod_m = Convert.ToString(Convert.ToString(DataGridView1.Rows(i).Cells("ean").Value))
+                kod_m = Convert.ToString(DataGridView1.Rows(i).Cells("ean").Value)
                 data = "0"
                 If IsNumeric(vat) Then data = vat
                 If IsNumeric(ilosc) Then
@@ -556,10 +556,10 @@ Public Class Form1
             For i = 0 To il - 1
                 kod_m = Convert.ToString(DataGridView1.Rows(i).Cells("jm").Value)
                 nazwa_tow = DataGridView1.Rows(i).Cells("nazwa").Value.ToString.Replace(";", "")
-                podatek0 = Convert.ToString(Convert.ToString(DataGridView1.Rows(i).Cells("podatek0").Value))
+                podatek0 = Convert.ToString(DataGridView1.Rows(i).Cells("podatek0").Value)
                 ilosc = Convert.ToString(DataGridView1.Rows(i).Cells("ilosc").Value)
                 w2 = Convert.ToString(DataGridView1.Rows(i).Cells("netto").Value)
-                ean = Convert.ToString(Convert.ToString(DataGridView1.Rows(i).Cells("ean").Value))
+                ean = Convert.ToString(DataGridView1.Rows(i).Cells("ean").Value)
                 w1 = Convert.ToString(DataGridView1.Rows(i).Cells("wnetto").Value)
                 w3 = Convert.ToString(DataGridView1.Rows(i).Cells("wvat").Value)
                 w4 = Convert.ToString(DataGridView1.Rows(i).Cells("wbrutto").Value)
@@ -631,10 +631,10 @@ Public Class Form1
                 kod = Convert.ToString(DataGridView1.Rows(i).Cells("indeks").Value)
                 kod_m = Convert.ToString(DataGridView1.Rows(i).Cells("jm").Value)
                 nazwa_tow = DataGridView1.Rows(i).Cells("nazwa").Value.ToString.Replace(";", "")
-                vat = Convert.ToString(Convert.ToString(DataGridView1.Rows(i).Cells("podatek0").Value))
+                vat = Convert.ToString(DataGridView1.Rows(i).Cells("podatek0").Value)
                 ilosc = Convert.ToString(DataGridView1.Rows(i).Cells("ilosc").Value)
                 w1n = Convert.ToString(DataGridView1.Rows(i).Cells("netto").Value)
-                ean = Convert.ToString(Convert.ToString(DataGridView1.Rows(i).Cells("ean").Value))
+                ean = Convert.ToString(DataGridView1.Rows(i).Cells("ean").Value)
                 w1 = Convert.ToString(DataGridView1.Rows(i).Cells("wnetto").Value)
                 data = "0"
                 If IsNumeric(vat) Then data = vat
@@ -684,7 +684,7 @@ Public Class Form1
         Dim temp_txt As String = str.ToString
         Dim i As Integer
         For i = 1 To Len(znaki)
-            temp_txt = temp_txt.ToString.Replace(Mid(znaki, i, 1), "_")
+            temp_txt = temp_txt.Replace(Mid(znaki, i, 1), "_")
         Next
         Return temp_txt
     End Function
@@ -871,7 +871,7 @@ Public Class Form1
         If Len(nazwa_pliku) = 0 Then
             nazwa_pliku = Strings.Format(Now, "HHmmss")
         End If
-        Dim filename As String = Convert.ToString(nazwa_pliku & ".pdf")
+        Dim filename As String = nazwa_pliku & ".pdf"
         'Deleting a dupplicate file if it already exists
         If System.IO.File.Exists(filename) Then
             Try
