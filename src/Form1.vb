@@ -472,19 +472,17 @@ Public Class Form1
         ' False, so that no empty new-row placeholder is counted.
         Dim il As Int16 = Convert.ToInt16(DataGridView1.RowCount)
         Dim i As Integer
-        Dim ilosc, nazwa_tow, data, w1n, w2, kod_m, vat, podatek0 As String
+        Dim ilosc, nazwa_tow, netto, w2, kod_m, vat, ean As String
         Try
             For i = 0 To il - 1
-                podatek0 = Convert.ToString(DataGridView1.Rows(i).Cells("jm").Value)
+                kod_m = Convert.ToString(DataGridView1.Rows(i).Cells("jm").Value)
                 ' nazwa must be set on every row, because Value.ToString is called on it directly.
                 ' Semicolons are removed so the name cannot split the field.
                 nazwa_tow = DataGridView1.Rows(i).Cells("nazwa").Value.ToString.Replace(";", "")
                 vat = Convert.ToString(DataGridView1.Rows(i).Cells("podatek0").Value)
                 ilosc = Convert.ToString(DataGridView1.Rows(i).Cells("ilosc").Value)
-                w1n = Convert.ToString(DataGridView1.Rows(i).Cells("netto").Value)
-                kod_m = Convert.ToString(DataGridView1.Rows(i).Cells("ean").Value)
-                data = "0"
-                If IsNumeric(vat) Then data = vat
+                netto = Convert.ToString(DataGridView1.Rows(i).Cells("netto").Value)
+                ean = Convert.ToString(DataGridView1.Rows(i).Cells("ean").Value)
                 If IsNumeric(ilosc) Then
                     ' Whole quantities lose their decimals: "5,00" becomes "5", while "2,5" stays and
                     ' is later written as "2.5".
@@ -494,7 +492,7 @@ Public Class Form1
                 End If
                 w2 = ""
                 ' Field order: EAN; quantity; net price; name; VAT rate; empty; unit; document number.
-                txt1.WriteLine(kod_m & ";" & przecinek_na_kropka(ilosc) & ";" & przecinek_na_kropka(w1n) & ";" & nazwa_tow & ";" & vat & ";" & w2 & ";" & podatek0 & ";" & numer_fv)
+                txt1.WriteLine(ean & ";" & przecinek_na_kropka(ilosc) & ";" & przecinek_na_kropka(netto) & ";" & nazwa_tow & ";" & vat & ";" & w2 & ";" & kod_m & ";" & numer_fv)
             Next i
         Catch
             ' The file is closed before the error goes on, so it is not left open and locked.
@@ -517,7 +515,7 @@ Public Class Form1
         Dim txt1 As New StreamWriter(fileStream, System.Text.Encoding.Default)
         Dim il As Int16 = Convert.ToInt16(DataGridView1.RowCount)
         Dim i As Integer
-        Dim ilosc, nazwa_tow, kod_m, w4, w2, ean, vat, podatek0, w1, w3 As String
+        Dim ilosc, nazwa_tow, kod_m, wbrutto, netto, ean, podatek0, wnetto, wvat As String
         Dim suma_net23, suma_net8, suma_net5, suma_vat23, suma_vat8, suma_vat5, wartosc_brutto As Double
         suma_net23 = 0
         suma_net8 = 0
@@ -558,28 +556,26 @@ Public Class Form1
                 nazwa_tow = DataGridView1.Rows(i).Cells("nazwa").Value.ToString.Replace(";", "")
                 podatek0 = Convert.ToString(DataGridView1.Rows(i).Cells("podatek0").Value)
                 ilosc = Convert.ToString(DataGridView1.Rows(i).Cells("ilosc").Value)
-                w2 = Convert.ToString(DataGridView1.Rows(i).Cells("netto").Value)
+                netto = Convert.ToString(DataGridView1.Rows(i).Cells("netto").Value)
                 ean = Convert.ToString(DataGridView1.Rows(i).Cells("ean").Value)
-                w1 = Convert.ToString(DataGridView1.Rows(i).Cells("wnetto").Value)
-                w3 = Convert.ToString(DataGridView1.Rows(i).Cells("wvat").Value)
-                w4 = Convert.ToString(DataGridView1.Rows(i).Cells("wbrutto").Value)
+                wnetto = Convert.ToString(DataGridView1.Rows(i).Cells("wnetto").Value)
+                wvat = Convert.ToString(DataGridView1.Rows(i).Cells("wvat").Value)
+                wbrutto = Convert.ToString(DataGridView1.Rows(i).Cells("wbrutto").Value)
                 If podatek0 = "23" Then
-                    suma_net23 = suma_net23 + Convert.ToDouble(w1.Replace(".", ","))
-                    suma_vat23 = suma_vat23 + Convert.ToDouble(w3.Replace(".", ","))
+                    suma_net23 = suma_net23 + Convert.ToDouble(wnetto.Replace(".", ","))
+                    suma_vat23 = suma_vat23 + Convert.ToDouble(wvat.Replace(".", ","))
                 End If
                 If podatek0 = "8" Then
-                    suma_net8 = suma_net8 + Convert.ToDouble(w1.Replace(".", ","))
-                    suma_vat8 = suma_vat8 + Convert.ToDouble(w3.Replace(".", ","))
+                    suma_net8 = suma_net8 + Convert.ToDouble(wnetto.Replace(".", ","))
+                    suma_vat8 = suma_vat8 + Convert.ToDouble(wvat.Replace(".", ","))
                 End If
                 If podatek0 = "5" Then
-                    suma_net5 = suma_net5 + Convert.ToDouble(w1.Replace(".", ","))
-                    suma_vat5 = suma_vat5 + Convert.ToDouble(w3.Replace(".", ","))
+                    suma_net5 = suma_net5 + Convert.ToDouble(wnetto.Replace(".", ","))
+                    suma_vat5 = suma_vat5 + Convert.ToDouble(wvat.Replace(".", ","))
                 End If
-                ' w4 is converted on every row, so wbrutto must hold a number on every row. w1 and w3
+                ' wbrutto is converted on every row, so it must hold a number on every row. wnetto and wvat
                 ' need to be numbers only on rows whose rate is 23, 8 or 5.
-                wartosc_brutto = wartosc_brutto + Convert.ToDouble(w4.Replace(".", ","))
-                vat = "0"
-                If IsNumeric(podatek0) Then vat = podatek0
+                wartosc_brutto = wartosc_brutto + Convert.ToDouble(wbrutto.Replace(".", ","))
                 If IsNumeric(ilosc) Then
                     If Convert.ToDouble(ilosc) = Int(Convert.ToDouble(ilosc)) Then
                         ilosc = Convert.ToString(Int(Convert.ToDouble(ilosc)))
@@ -588,7 +584,7 @@ Public Class Form1
                 ' Tag names, including the "n" after Cena{ and Wartosc{, must match the ones
                 ' ReadTXTfile looks for, so the file can be read back. The line has 10 closing braces,
                 ' which Split turns into 11 pieces, and that passes the "> 10" check there.
-                txt1.WriteLine("Linia:" & "Nazwa{" & Trim(nazwa_tow) & "}" & "Kod{" & ean & "}" & "Sww{" & "}" & "PKWiU{" & "}" & "Vat{" & podatek0 & "}" & "Jm{" & kod_m & "}" & "Ilosc{" & ilosc & "}" & "Cena{n" & w2 & "}" & "Wartosc{n" & w1 & "}" & "CenaSp{n" & w4 & "}")
+                txt1.WriteLine("Linia:" & "Nazwa{" & Trim(nazwa_tow) & "}" & "Kod{" & ean & "}" & "Sww{" & "}" & "PKWiU{" & "}" & "Vat{" & podatek0 & "}" & "Jm{" & kod_m & "}" & "Ilosc{" & ilosc & "}" & "Cena{n" & netto & "}" & "Wartosc{n" & wnetto & "}" & "CenaSp{n" & wbrutto & "}")
             Next i
         Catch
             ' The file is closed before the error goes on, so it is not left open and locked.
@@ -625,7 +621,7 @@ Public Class Form1
         txt1.WriteLine("1|1|SUBIEKT|SUBIEKT|" & numer_fv & "|" & nip_odbiorcy & "|" & dozaplaty & "|" & txt_to_date(data_fv) & " 00:00:00|" & IIf(data_fv = termin_plat, "G", "P") & "|" & il)
         txt1.WriteLine("[POZYCJE](INDEKS|IL_OPK_ZB|ILOSC|CENA_N|VAT|J_M|OPAKOWANIE|KOD_KR|WARTOSC_N|NAZWA|SWW|INDEKS_ODB|CENA_DET|IL_W_DISP)")
         Dim i As Integer
-        Dim ilosc, nazwa_tow, kod, data, w1n, w2, kod_m, vat, ean, w1 As String
+        Dim ilosc, nazwa_tow, kod, netto, w2, kod_m, vat, ean, wnetto As String
         Try
             For i = 0 To il - 1
                 kod = Convert.ToString(DataGridView1.Rows(i).Cells("indeks").Value)
@@ -633,11 +629,9 @@ Public Class Form1
                 nazwa_tow = DataGridView1.Rows(i).Cells("nazwa").Value.ToString.Replace(";", "")
                 vat = Convert.ToString(DataGridView1.Rows(i).Cells("podatek0").Value)
                 ilosc = Convert.ToString(DataGridView1.Rows(i).Cells("ilosc").Value)
-                w1n = Convert.ToString(DataGridView1.Rows(i).Cells("netto").Value)
+                netto = Convert.ToString(DataGridView1.Rows(i).Cells("netto").Value)
                 ean = Convert.ToString(DataGridView1.Rows(i).Cells("ean").Value)
-                w1 = Convert.ToString(DataGridView1.Rows(i).Cells("wnetto").Value)
-                data = "0"
-                If IsNumeric(vat) Then data = vat
+                wnetto = Convert.ToString(DataGridView1.Rows(i).Cells("wnetto").Value)
                 If IsNumeric(ilosc) Then
                     If Convert.ToDouble(ilosc) = Int(Convert.ToDouble(ilosc)) Then
                         ilosc = Convert.ToString(Int(Convert.ToDouble(ilosc)))
@@ -646,7 +640,7 @@ Public Class Form1
                 w2 = ""
                 ' 14 fields, one per name in the [POZYCJE] header. IL_OPK_ZB is always 1; OPAKOWANIE,
                 ' SWW and the last three fields are empty.
-                txt1.WriteLine(kod & "|1|" & przecinek_na_kropka(ilosc) & "|" & przecinek_na_kropka(w1n) & "|" & vat & "|" & kod_m & "||" & ean & "|" & przecinek_na_kropka(w1) & "|" & nazwa_tow & "|" & w2 & "|||")
+                txt1.WriteLine(kod & "|1|" & przecinek_na_kropka(ilosc) & "|" & przecinek_na_kropka(netto) & "|" & vat & "|" & kod_m & "||" & ean & "|" & przecinek_na_kropka(wnetto) & "|" & nazwa_tow & "|" & w2 & "|||")
             Next
         Catch
             ' The file is closed before the error goes on, so it is not left open and locked.
