@@ -331,7 +331,7 @@ Public Class Form1
             ' Only lines containing a double quote are parsed as data. Section marker lines just
             ' switch state. Commas outside quotes become tabs and commas inside quotes are kept,
             ' so a quoted value may contain commas.
-            If tablica_linijka(nn).Contains(ChrW(34)) Then
+            If tablica_linijka(nn).Contains("""") Then
                 Dim chars As Char() = tablica_linijka(nn).ToCharArray
                 Dim s As String = ""
 
